@@ -1,0 +1,31 @@
+Public Class FormTests
+    ' Module1 uses the thread's default instance, so each test opens its own.
+    Private Function OpenForm() As WindowsApplication1.Form1
+        Dim form = WindowsApplication1.My.MyProject.Forms.Form1
+        form.Show()
+        form.Button1.PerformClick()
+        Return form
+    End Function
+
+    <Fact>
+    Public Sub EachWriteReachesTheBoard()
+        Dim form = OpenForm()
+        Dim buttons = {form.Button2, form.Button3, form.Button4, form.Button5}
+        Dim values() As Integer = {&HC3, &H5A, &HF, &H81}
+        Dim commands() As String = {"wr ff06 C3", "wr ff01 5A", "wr ff21 F", "wr ff31 81"}
+        For i = 0 To 3
+            form.NumericUpDown1.Value = values(i)
+            buttons(i).PerformClick()
+            Assert.Contains(commands(i) + vbCrLf, form.TextBox2.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub P1RShowsWhatP1Wrote()
+        Dim form = OpenForm()
+        form.NumericUpDown1.Value = &H5A
+        form.Button3.PerformClick()
+        form.Button6.PerformClick()
+        Assert.Equal("5A", form.Label1.Text)
+    End Sub
+End Class
