@@ -54,12 +54,13 @@ Module Module1
             MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Try
-            ' The reply counts as complete once the number of waiting bytes stays the same across
-            ' a 2 ms pause.
+            ' The reply counts as complete once some bytes (or after about 1 s, none) stay the same in
+            ' number across a 2 ms pause.
             Do While True
                 c = Form1.SerialPort1.BytesToRead
                 Threading.Thread.Sleep(2)
-                If c = Form1.SerialPort1.BytesToRead Then Exit Do
+                If c = Form1.SerialPort1.BytesToRead And (c > 0 Or i > 500) Then Exit Do
+                i += 1
             Loop
             For i = 0 To c - 1
                 RDat(i) = CByte(Form1.SerialPort1.ReadByte)

@@ -1,6 +1,6 @@
-' Stand-in for the serial port and the board's monitor behind it, built in off Windows only, where
-' no board is and Mono's own SerialPort cannot carry the jobs. It keeps the board's 64 KiB, echoes
-' each command and answers "wr ADDR DATA" and "dump ADDR COUNT" (hex).
+' Stand-in for the serial port and the board's monitor, built in off Windows only, where no board
+' is. It keeps the board's 64 KiB, echoes each command and answers "wr ADDR DATA" and
+' "dump ADDR COUNT" (hex); BytesToRead counts a reply from 10 ms on.
 Namespace Global.System.IO.Ports
     Public Class SerialPort
         Public Event DataReceived As SerialDataReceivedEventHandler
@@ -10,6 +10,7 @@ Namespace Global.System.IO.Ports
         Private Pending As String = ""
         Private Output As String = ""
         Private IsOpen As Boolean
+        Private Ready As Date
 
         Public Sub Open()
             IsOpen = True
@@ -21,6 +22,7 @@ Namespace Global.System.IO.Ports
 
         Public Sub Write(ByVal text As String)
             CheckOpen()
+            Ready = Now.AddMilliseconds(10)
             Dim lines() As String = (Pending + text).Split(vbCr)
             Pending = lines(lines.Length - 1)
             For i As Integer = 0 To lines.Length - 2
@@ -47,7 +49,7 @@ Namespace Global.System.IO.Ports
         Public ReadOnly Property BytesToRead As Integer
             Get
                 CheckOpen()
-                Return Output.Length
+                Return If(Now < Ready, 0, Output.Length)
             End Get
         End Property
 

@@ -1,5 +1,5 @@
 Public Class FormTests
-    ' Module1 uses the thread's default instance, so each test opens its own.
+    ' Module1 uses this thread's default Form1.
     Private Function OpenForm() As WindowsApplication1.Form1
         Dim form = WindowsApplication1.My.MyProject.Forms.Form1
         form.Show()
@@ -23,9 +23,11 @@ Public Class FormTests
     <Fact>
     Public Sub P1RShowsWhatP1Wrote()
         Dim form = OpenForm()
-        form.NumericUpDown1.Value = &H5A
-        form.Button3.PerformClick()
-        form.Button6.PerformClick()
-        Assert.Equal("5A", form.Label1.Text)
+        For Each value In {&H5A, &HC3}
+            form.NumericUpDown1.Value = value
+            form.Button3.PerformClick()
+            form.Button6.PerformClick()
+            Assert.Equal(Hex(value), form.Label1.Text)
+        Next
     End Sub
 End Class
