@@ -5,7 +5,7 @@ Module Module1
         Dim txt As String
         ' Hex adds no prefix and the carriage return ends the command, e.g. 255 sends "wr ff06
         ' FF".
-        txt = "wr ff06 " + Hex(dat) + Convert.ToChar(13)
+        txt = "wr ff06 " + Hex(dat) + vbCr
         Try
             Form1.SerialPort1.Write(txt)
         Catch ex As Exception
@@ -15,7 +15,7 @@ Module Module1
 
     Sub P1(ByVal dat As Integer)
         Dim txt As String
-        txt = "wr ff01 " + Hex(dat) + Convert.ToChar(13)
+        txt = "wr ff01 " + Hex(dat) + vbCr
         Try
             Form1.SerialPort1.Write(txt)
         Catch ex As Exception
@@ -25,7 +25,7 @@ Module Module1
 
     Sub PM1(ByVal dat As Integer)
         Dim txt As String
-        txt = "wr ff21 " + Hex(dat) + Convert.ToChar(13)
+        txt = "wr ff21 " + Hex(dat) + vbCr
         Try
             Form1.SerialPort1.Write(txt)
         Catch ex As Exception
@@ -34,7 +34,7 @@ Module Module1
     End Sub
     Sub PU1(ByVal dat As Integer)
         Dim txt As String
-        txt = "wr ff31 " + Hex(dat) + Convert.ToChar(13)
+        txt = "wr ff31 " + Hex(dat) + vbCr
         Try
             Form1.SerialPort1.Write(txt)
         Catch ex As Exception
@@ -47,7 +47,7 @@ Module Module1
         Dim c As Integer
         Dim i As Integer
         Form1.SerialPort1.ReceivedBytesThreshold = 1000
-        txt = "dump ff01" + " 1" + Convert.ToChar(13)
+        txt = "dump ff01" + " 1" + vbCr
         Try
             Form1.SerialPort1.Write(txt)
         Catch ex As Exception
