@@ -43,7 +43,6 @@ Module Module1
     End Sub
     Function P1R() As Integer
         Dim txt As String
-        Dim res As String
         Dim c As Integer
         Dim i As Integer
         Form1.SerialPort1.ReceivedBytesThreshold = 1000
@@ -66,7 +65,6 @@ Module Module1
                 RDat(i) = CByte(Form1.SerialPort1.ReadByte)
             Next
         Catch ex As Exception
-            res = ex.Message
         End Try
         Form1.SerialPort1.ReceivedBytesThreshold = 1
         ' The port value is read from reply bytes 18 and 19 as two hex digits, so it depends on
